@@ -80,4 +80,150 @@ Partial Public Class MainForm
         AddHandler OpenAdTimer.Tick, AddressOf OpenAdTimer_Tick
     End Sub
 
+    Private Sub MainForm_Load()
+        If DefaultOutputPath Is Nothing Then DefaultOutputPath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        UpdateWorker.RunWorkerAsync()
+    End Sub
+
+    Private Sub MainForm_FormClosing()
+        My.Settings.Save()
+    End Sub
+
+    Private Sub SettingsButton_Click()
+        Using dialog As New Form With {.Text = "Settings"}
+            dialog.Controls.Add(New PropertyGrid With {.Dock = DockStyle.Fill, .SelectedObject = My.Settings})
+            dialog.ShowDialog()
+        End Using
+        My.Settings.Save()
+    End Sub
+
+    Private Sub StartButton_Click()
+        SessionKey = My.Settings.AccessToken
+        ActivePageLabel.Text = My.Settings.PageId
+        StartButton.Enabled = False
+        MainWorker.RunWorkerAsync()
+    End Sub
+
+    Private Sub MainWorker_DoWork(sender As Object, e As DoWorkEventArgs)
+        Dim page = JObject.Parse(New WebClient().DownloadString(My.Settings.GraphUrl & My.Settings.PageId & "/posts?access_token=" & SessionKey))
+        Dim kinds = {"data[*].likes.data[*]", "data[*].comments.data[*].from", "data[*].sharedposts.data[*].from"}
+        Dim fans As New Dictionary(Of String, Object())
+        For i = 0 To 2
+            For Each user In page.SelectTokens(kinds(i))
+                Dim id As String = user("id")
+                If Not fans.ContainsKey(id) Then fans(id) = {Nothing, user("first_name"), user("middle_name"), user("last_name"), user("name"), user("username"), id, user("link"), 0, 0, 0, 0}
+                fans(id)(8 + i) += 1
+                fans(id)(11) += 1
+            Next
+        Next
+        e.Result = fans.Values.OrderByDescending(Function(row) row(11)).ToList()
+    End Sub
+
+    Private Sub MainWorker_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+        StartButton.Enabled = True
+        If e.Error IsNot Nothing Then
+            StatusLabel.Text = e.Error.Message
+            Return
+        End If
+        ResultsGrid.Rows.Clear()
+        For Each row As Object() In e.Result
+            row(0) = ResultsGrid.Rows.Count + 1
+            ResultsGrid.Rows.Add(row)
+        Next
+    End Sub
+
+    Private Sub ResultsGrid_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs)
+        If e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
+            ResultsGrid.CurrentCell = ResultsGrid(e.ColumnIndex, e.RowIndex)
+            GridContextMenu.Show(Cursor.Position)
+        End If
+    End Sub
+
+    Private Function CurrentValue(column As DataGridViewColumn) As String
+        Return ResultsGrid.CurrentRow.Cells(column.Index).Value
+    End Function
+
+    Private Sub OpenPage(url As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", url) Else Process.Start(url)
+    End Sub
+
+    Private Sub OpenLinkItem_Click()
+        OpenPage(CurrentValue(LinkColumn))
+    End Sub
+
+    Private Sub NameItem_Click()
+        Clipboard.SetText(CurrentValue(NameColumn))
+    End Sub
+
+    Private Sub UsernameItem_Click()
+        Clipboard.SetText(CurrentValue(UsernameColumn))
+    End Sub
+
+    Private Sub LinkItem_Click()
+        Clipboard.SetText(CurrentValue(LinkColumn))
+    End Sub
+
+    Private Sub IdItem_Click()
+        Clipboard.SetText(CurrentValue(IdColumn))
+    End Sub
+
+    Private Sub AllItem_Click()
+        Clipboard.SetText(String.Join(vbTab, ResultsGrid.CurrentRow.Cells.Cast(Of DataGridViewCell).Select(Function(cell) cell.Value)))
+    End Sub
+
+    Private Sub AddNewItem_Click()
+        ResultsGrid.Rows.Add({ResultsGrid.Rows.Count + 1})
+    End Sub
+
+    Private Sub DeleteItem_Click()
+        ResultsGrid.Rows.Remove(ResultsGrid.CurrentRow)
+    End Sub
+
+    Private Sub OnItem_Click()
+        ResultsGrid.ReadOnly = Not OnItem.Checked
+    End Sub
+
+    Private Sub SaveReportButton_Click()
+        Dim report = Path.Combine(DefaultOutputPath, "Report.csv")
+        File.WriteAllLines(report, ResultsGrid.Rows.Cast(Of DataGridViewRow).Select(Function(row) String.Join(",", row.Cells.Cast(Of DataGridViewCell).Select(Function(cell) cell.Value))).Prepend(String.Join(",", ResultsGrid.Columns.Cast(Of DataGridViewColumn).Select(Function(column) column.HeaderText))))
+        StatusLabel.Text = "Saved " & report
+    End Sub
+
+    Private Sub GenerateImageButton_Click()
+        Dim banner = Path.Combine(DefaultOutputPath, "Banner.png")
+        Using image As New Bitmap(400, 240), canvas = Graphics.FromImage(image)
+            canvas.Clear(Color.White)
+            canvas.DrawString(String.Join(vbLf, ResultsGrid.Rows.Cast(Of DataGridViewRow).Take(10).Select(Function(row) row.Cells(SerialNoColumn.Index).Value & ". " & row.Cells(FullNameColumn.Index).Value)), Font, Brushes.Black, 10, 10)
+            image.Save(banner, Imaging.ImageFormat.Png)
+        End Using
+        StatusLabel.Text = "Saved " & banner
+    End Sub
+
+    Private Sub HelpButton_Click()
+        OpenPage(My.Settings.SiteUrl & "help")
+    End Sub
+
+    Private Sub LikeUsButton_Click()
+        OpenPage(My.Settings.SiteUrl & "like")
+    End Sub
+
+    Private Sub BuyButton_Click()
+        OpenPage(My.Settings.SiteUrl & "buy")
+    End Sub
+
+    Private Sub OpenAdTimer_Tick()
+        If isMouseWheelScrolledAtLeastOneTime Then
+            OpenAdTimer.Stop()
+            OpenPage(My.Settings.SiteUrl & "ad")
+        End If
+    End Sub
+
+    Private Sub UpdateWorker_DoWork(sender As Object, e As DoWorkEventArgs)
+        e.Result = New Version(New WebClient().DownloadString(My.Settings.SiteUrl & "version.txt"))
+    End Sub
+
+    Private Sub UpdateWorker_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+        If e.Error Is Nothing AndAlso e.Result > My.Application.Info.Version Then StatusLabel.Text = "Version " & e.Result.ToString & " is available"
+    End Sub
+
 End Class
